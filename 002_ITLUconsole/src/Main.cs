@@ -1,0 +1,42 @@
+using System;
+using System.Windows.Forms;
+using iTunesLibraryUpdater;
+using Microsoft.VisualBasic.CompilerServices;
+
+namespace ITLUconsole
+{
+    /// <summary>
+    /// Entry point. It starts the message loop on an STA thread, which Windows Forms needs.
+    /// </summary>
+    [StandardModule()]
+    internal sealed class Main
+    {
+        [STAThread()]
+        public static void main()
+        {
+            DefaultExceptionHandler deh = new DefaultExceptionHandler();
+
+            try
+            {
+                // GetCommandLineArgs includes the program path at index 0, which parseArguments
+                // relies on.
+                System.Windows.Forms.Application.Run(new AppConsole(System.Environment.GetCommandLineArgs()));
+            }
+            catch (ObjectDisposedException ex)
+            {
+                // This is expected when parsing fails and Quit closes the form before Run starts,
+                // so it is ignored.
+                ProjectData.SetProjectError(ex);
+                ObjectDisposedException odex = ex;
+                ProjectData.ClearProjectError();
+            }
+            catch (Exception ex)
+            {
+                ProjectData.SetProjectError(ex);
+                Exception ed = ex;
+                deh.OnGenericException(ed);
+                ProjectData.ClearProjectError();
+            }
+        }
+    }
+}
