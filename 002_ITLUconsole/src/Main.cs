@@ -9,10 +9,10 @@ namespace ITLUconsole
     /// Entry point. It starts the message loop on an STA thread, which Windows Forms needs.
     /// </summary>
     [StandardModule()]
-    internal sealed class Main
+    internal sealed class Program
     {
         [STAThread()]
-        public static void main()
+        public static void Main()
         {
             DefaultExceptionHandler deh = new DefaultExceptionHandler();
 
