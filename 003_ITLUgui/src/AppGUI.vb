@@ -21,6 +21,8 @@ Public Class AppGUI
         End If
 
         'Add any initialization after the InitializeComponent() call.
+        ' The designed height, which AppGUI_Load keeps as the only height.
+        WindowHeight = Size
         lblFooterText.Text = "Ready"
 
         ' A profile path is read only from the second argument. With fewer than two arguments, the

@@ -68,13 +68,13 @@ Public Class StatusDialog
         ' Icon values are indexes into typeIcons: 0 start, 1 status, 2 done, 3 fault. Any other
         ' operation keeps the default of 0.
         Select Case Text.Operation
-            Case iTunesLibraryUpdater.Interfaces.ThreadMessage.Type.Complete
+            Case iTunesLibraryUpdater.Interfaces.ThreadMessage.Type.FileAdd
                 Icon = 2
-            Case iTunesLibraryUpdater.Interfaces.ThreadMessage.Type.Status
+            Case iTunesLibraryUpdater.Interfaces.ThreadMessage.Type.Information
                 Icon = 1
-            Case iTunesLibraryUpdater.Interfaces.ThreadMessage.Type.Start
+            Case iTunesLibraryUpdater.Interfaces.ThreadMessage.Type.FileDelete
                 Icon = 0
-            Case iTunesLibraryUpdater.Interfaces.ThreadMessage.Type.Fault
+            Case iTunesLibraryUpdater.Interfaces.ThreadMessage.Type.Failure
                 Icon = 3
         End Select
 
@@ -95,7 +95,7 @@ Public Class StatusDialog
         lvStatus.EnsureVisible(lvStatus.Items.Count - 1)
     End Sub
 
-    Public Sub Start(ByVal Controller As iTunesLibraryUpdater.Controller) Implements iTunesLibraryUpdater.Interfaces.IClient.Started
+    Public Sub Start(ByVal Controller As iTunesLibraryUpdater.Controller) Implements iTunesLibraryUpdater.Interfaces.IClient.Start
         mActive = True
         With lvStatus.Items.Add("Initializing engine...", 2)
             .SubItems.Add("Initializing engine...")
