@@ -1,0 +1,90 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Threading
+Imports Xunit
+
+' The forms share the process's open-form list and the engine allows one run at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' A scratch folder per test that is also My Music, so the iTunes stand-in keeps its library there;
+''' and the means to drive the program's forms as a person would, under Xvfb.
+''' </summary>
+Public MustInherit Class Ui
+    Implements IDisposable
+
+    Protected ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "itlu-gui-" & Guid.NewGuid.ToString("N"))
+
+    Protected Sub New()
+        Directory.CreateDirectory(Root)
+        Environment.SetEnvironmentVariable("XDG_MUSIC_DIR", Root)
+    End Sub
+
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
+        For Each open As Form In Application.OpenForms.Cast(Of Form).ToArray
+            open.Dispose()
+        Next
+        Directory.Delete(Root, True)
+    End Sub
+
+    Protected Function MakeFile(ByVal name As String) As String
+        Dim file As String = Path.Combine(Root, name)
+        Directory.CreateDirectory(Path.GetDirectoryName(file))
+        System.IO.File.WriteAllText(file, "music")
+        Return file
+    End Function
+
+    ''' <summary>
+    ''' Clicks the button with the given text on the next window that opens, once ready says it
+    ''' may: the way to answer a modal dialog, whose ShowDialog only returns when it closes.
+    ''' </summary>
+    Protected Shared Sub Answer(ByVal buttonText As String, Optional ByVal ready As Func(Of Form, Boolean) = Nothing)
+        Dim known As New List(Of Form)(Application.OpenForms.Cast(Of Form))
+        Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   For Each dialog As Form In Application.OpenForms.Cast(Of Form).ToArray
+                                       Dim button As Button = FindButton(dialog, buttonText)
+                                       If known.Contains(dialog) OrElse Not dialog.Visible OrElse button Is Nothing Then Continue For
+                                       If ready IsNot Nothing AndAlso Not ready(dialog) Then Continue For
+                                       timer.Dispose()
+                                       button.PerformClick()
+                                       Return
+                                   Next
+                               End Sub
+        timer.Start()
+    End Sub
+
+    Private Shared Function FindButton(ByVal parent As Control, ByVal text As String) As Button
+        For Each child As Control In parent.Controls
+            If TypeOf child Is Button AndAlso child.Text.Replace("&", "") = text Then Return CType(child, Button)
+            Dim found As Button = FindButton(child, text)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Pumps the message loop until the condition holds.
+    ''' </summary>
+    Protected Shared Sub WaitFor(ByVal condition As Func(Of Boolean))
+        Dim deadline As Date = Date.Now.AddSeconds(30)
+        Do Until condition()
+            Assert.True(Date.Now < deadline, "timed out")
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' A key released on the control, as the keyboard delivers it.
+    ''' </summary>
+    Protected Shared Sub KeyUp(ByVal target As Control, ByVal key As Keys)
+        GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {New KeyEventArgs(key)})
+    End Sub
+
+    Protected Shared Function Shown(Of T As Form)(ByVal window As T) As T
+        window.Show()
+        Application.DoEvents()
+        Return window
+    End Function
+End Class
