@@ -188,7 +188,7 @@ Public Class EngineJobTests
         Assert.False(second.Cancelled)
         Assert.True(first.Done.Wait(30000))
         Assert.False(first.Cancelled)
-        WaitForEngineToBeFree()
+        EngineSlot.Free()
     End Sub
 
     <Fact>
@@ -202,7 +202,8 @@ Public Class EngineJobTests
 
         Assert.IsAssignableFrom(Of Xml.XmlException)(client.Failure)
         Assert.True(client.Cancelled)
-        Dim logged As String = String.Concat(From entry In Directory.GetFiles(log, "*.log", SearchOption.AllDirectories) Select File.ReadAllText(entry))
-        Assert.Contains(client.Failure.Message, logged)
+        Dim logged As Func(Of String) = Function() String.Concat(From entry In Directory.GetFiles(log, "*.log", SearchOption.AllDirectories) Select File.ReadAllText(entry))
+        SpinWait.SpinUntil(Function() Directory.Exists(log) AndAlso logged().Contains(client.Failure.Message), 10000)
+        Assert.Contains(client.Failure.Message, logged())
     End Sub
 End Class

@@ -79,28 +79,9 @@ Public MustInherit Class Scratch
         Dim controller As New Controller(client)
         controller.Start(config)
         Assert.True(client.Done.Wait(30000), "the engine did not complete")
-        WaitForEngineToBeFree()
+        EngineSlot.Free()
         Return client
     End Function
-
-    ''' <summary>
-    ''' A worker holds the engine's named semaphore until it is collected, as AppGUI collects
-    ''' after each run.
-    ''' </summary>
-    Protected Shared Sub WaitForEngineToBeFree()
-        For attempt As Integer = 1 To 100
-            GC.Collect()
-            GC.WaitForPendingFinalizers()
-            GC.Collect()
-            Using engine As New Semaphore(1, 1, "iTLU")
-                If engine.WaitOne(0) Then
-                    engine.Release()
-                    Return
-                End If
-            End Using
-            Thread.Sleep(50)
-        Next
-    End Sub
 End Class
 
 ''' <summary>

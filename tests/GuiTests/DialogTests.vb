@@ -16,11 +16,12 @@ Public Class DialogTests
         config.localDirectories.Add(Path.GetDirectoryName(MakeFile("Music/a.mp3")))
         Dim status As New StatusDialog
         status.start(config)
-        status.Show()
+        Dim closing As New ComponentModel.CancelEventArgs
 
-        status.Close()
-        Assert.True(status.Visible)
-        status.btnAbort.PerformClick()
+        Raise(status, "OnClosing", closing)
+        Assert.True(closing.Cancel)
+        Raise(status.btnAbort, "OnClick", EventArgs.Empty)
+        status.Show()
         WaitFor(Function() status.btnClose.Enabled)
 
         Assert.Equal("Please wait...", status.lvStatus.Items(1).Text)

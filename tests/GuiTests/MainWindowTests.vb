@@ -20,7 +20,7 @@ Public Class MainWindowTests
         gui.txtLocation.Text = music.ToUpper
         gui.btnAddLocation.PerformClick()
         gui.txtLocation.Text = Path.Combine(Root, "nowhere")
-        KeyUp(gui.txtLocation, Keys.Enter)
+        Raise(gui.txtLocation, "OnKeyUp", New KeyEventArgs(Keys.Enter))
         Assert.Equal("Invalid path", gui.pathError.GetError(gui.lstLocations))
         gui.dlgFolder.SelectedPath = more
         Answer("OK")
@@ -40,7 +40,7 @@ Public Class MainWindowTests
         Assert.True(gui.btnRemoveLocation.Enabled)
         gui.btnRemoveLocation.PerformClick()
         gui.lstLocations.SelectedIndex = 0
-        KeyUp(gui.lstLocations, Keys.Delete)
+        Raise(gui.lstLocations, "OnKeyUp", New KeyEventArgs(Keys.Delete))
         gui.lstLocations.SelectedIndex = 1
         gui.DeleteToolStripMenuItem.PerformClick()
 

@@ -24,6 +24,7 @@ Public MustInherit Class Ui
         For Each open As Form In Application.OpenForms.Cast(Of Form).ToArray
             open.Dispose()
         Next
+        EngineSlot.Free()
         Directory.Delete(Root, True)
     End Sub
 
@@ -76,10 +77,11 @@ Public MustInherit Class Ui
     End Sub
 
     ''' <summary>
-    ''' A key released on the control, as the keyboard delivers it.
+    ''' Raises an event of the control as Windows Forms does, through its On... method: a key
+    ''' released, or a click that must come before the window shows.
     ''' </summary>
-    Protected Shared Sub KeyUp(ByVal target As Control, ByVal key As Keys)
-        GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {New KeyEventArgs(key)})
+    Protected Shared Sub Raise(ByVal target As Control, ByVal method As String, ByVal e As EventArgs)
+        target.GetType.GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType}, Nothing).Invoke(target, {e})
     End Sub
 
     Protected Shared Function Shown(Of T As Form)(ByVal window As T) As T
