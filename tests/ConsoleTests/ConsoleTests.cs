@@ -56,6 +56,10 @@ namespace ConsoleTests
                 .OrderBy(p => p, StringComparer.Ordinal).ToArray();
         }
 
+        /// <summary>
+        /// What the program prints; what it writes to standard error and to the event log follows,
+        /// to tell why a run went wrong.
+        /// </summary>
         private string RunConsole(params string[] arguments)
         {
             var start = new ProcessStartInfo("bash", "\"" + RunScript + "\" console " + string.Join(" ", arguments.Select(a => "\"" + a + "\"")))
@@ -63,14 +67,19 @@ namespace ConsoleTests
                 WorkingDirectory = root,
                 UseShellExecute = false,
                 RedirectStandardOutput = true,
+                RedirectStandardError = true,
             };
             start.EnvironmentVariables["HOME"] = root;
             start.EnvironmentVariables.Remove("XDG_MUSIC_DIR");
+            start.EnvironmentVariables["MONO_EVENTLOG_TYPE"] = "local:" + Path.Combine(root, "eventlog");
             using (Process console = Process.Start(start))
             {
+                var errors = console.StandardError.ReadToEndAsync();
                 string output = console.StandardOutput.ReadToEnd();
                 Assert.True(console.WaitForExit(60000), "the console program did not end");
-                return output;
+                string log = Path.Combine(root, "eventlog");
+                string logged = Directory.Exists(log) ? string.Concat(Directory.GetFiles(log, "*.log", SearchOption.AllDirectories).Select(File.ReadAllText)) : "";
+                return output + "\nstandard error:\n" + errors.Result + "\nevent log:\n" + logged;
             }
         }
 
@@ -107,7 +116,7 @@ namespace ConsoleTests
 
             Assert.Contains("Removed track: \\\\" + Path.Combine(root, "Music/gone.mp3").Substring(1).Replace('/', '\\'), output);
             Assert.Contains("Added track: " + added, output);
-            Assert.EndsWith("\r\nCompleted\n", output);
+            Assert.Contains("\r\nCompleted\n", output);
             Assert.Equal(new[] { kept, added }, LibraryPaths());
         }
 
