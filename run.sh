@@ -7,9 +7,10 @@
 set -e
 here=$(cd "$(dirname "$0")" && pwd)
 
-# Both programs host forms, so they need an X display.
+# Both programs host forms, so they need an X display. Without -noreset the server resets when its
+# last client leaves, and a program that starts just then finds no display.
 if [ -z "$DISPLAY" ]; then
-    exec xvfb-run -a "$0" "$@"
+    exec xvfb-run -a -s "-screen 0 1280x1024x24 -noreset" "$0" "$@"
 fi
 
 export MONO_IOMAP=all
