@@ -49,8 +49,9 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub CleanModesFollowTheCleanCheckBox()
+    Public Sub WindowKeepsItsHeightAndCleanModesFollowTheCleanCheckBox()
         Dim gui As AppGUI = Shown(New AppGUI({"ITLUgui.exe"}))
+        Assert.Equal(gui.MinimumSize.Height, gui.Height)
         Assert.False(gui.gpbCleanModes.Enabled Or gui.btnXMLSettings.Enabled)
 
         gui.chkCleanOrphanedFiles.Checked = True
