@@ -188,7 +188,7 @@ Public Class EngineJobTests
         Assert.False(second.Cancelled)
         Assert.True(first.Done.Wait(30000))
         Assert.False(first.Cancelled)
-        EngineSlot.Free()
+        FreeEngine()
     End Sub
 
     <Fact>

@@ -22,7 +22,7 @@ Public MustInherit Class Scratch
         Environment.SetEnvironmentVariable("XDG_MUSIC_DIR", Path.Combine(Root, "Music"))
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
         Directory.Delete(Root, True)
     End Sub
 
@@ -79,9 +79,29 @@ Public MustInherit Class Scratch
         Dim controller As New Controller(client)
         controller.Start(config)
         Assert.True(client.Done.Wait(30000), "the engine did not complete")
-        EngineSlot.Free()
+        FreeEngine()
         Return client
     End Function
+
+    ''' <summary>
+    ''' A finished worker keeps the engine's named semaphore until it is collected, as AppGUI collects
+    ''' after each run. Mono's conservative collector may keep a finished worker alive for long, so a
+    ''' test that still finds the slot taken after collecting gives it back itself.
+    ''' </summary>
+    Protected Shared Sub FreeEngine()
+        For attempt As Integer = 1 To 20
+            GC.Collect()
+            GC.WaitForPendingFinalizers()
+            GC.Collect()
+            Using engine As New Semaphore(1, 1, "iTLU")
+                If engine.WaitOne(0) OrElse attempt = 20 Then
+                    engine.Release()
+                    Return
+                End If
+            End Using
+            Thread.Sleep(50)
+        Next
+    End Sub
 End Class
 
 ''' <summary>

@@ -35,7 +35,7 @@ Public Class DialogTests
     <Fact>
     Public Sub XMLOptionsKeepAPathOnlyByOK()
         Dim library As String = MakeFile("library.xml")
-        MakeFile(Path.Combine("iTunes", "iTunes Music Library.xml"))
+        MakeFile("Music/iTunes/iTunes Music Library.xml")
         Dim config As New Settings
         Dim options As XMLOptions = Shown(New XMLOptions(config))
         Assert.True(options.rbAuto.Checked And options.txtXMLFile.ReadOnly)

@@ -136,6 +136,6 @@ Public Class MainWindowTests
         Assert.Equal(2, icons("Added track: " & song))
         Assert.Equal("Completed!", lines.Last.Text)
         Assert.Equal("Ready", gui.lblFooterText.Text)
-        Assert.Contains(song, File.ReadAllText(Path.Combine(Root, "iTunes", "iTunes Music Library.xml")))
+        Assert.Contains(song, File.ReadAllText(LibraryXml))
     End Sub
 End Class

@@ -1,39 +1,21 @@
-Imports System.IO
 Imports System.Reflection
 Imports System.Threading
 Imports Xunit
 
-' The forms share the process's open-form list and the engine allows one run at a time.
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 ''' <summary>
-''' A scratch folder per test that is also My Music, so the iTunes stand-in keeps its library there;
+''' A scratch folder per test that holds My Music, so the iTunes stand-in keeps its library there;
 ''' and the means to drive the program's forms as a person would, under Xvfb.
 ''' </summary>
 Public MustInherit Class Ui
-    Implements IDisposable
+    Inherits Scratch
 
-    Protected ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "itlu-gui-" & Guid.NewGuid.ToString("N"))
-
-    Protected Sub New()
-        Directory.CreateDirectory(Root)
-        Environment.SetEnvironmentVariable("XDG_MUSIC_DIR", Root)
-    End Sub
-
-    Public Overridable Sub Dispose() Implements IDisposable.Dispose
+    Public Overrides Sub Dispose()
         For Each open As Form In Application.OpenForms.Cast(Of Form).ToArray
             open.Dispose()
         Next
-        EngineSlot.Free()
-        Directory.Delete(Root, True)
+        FreeEngine()
+        MyBase.Dispose()
     End Sub
-
-    Protected Function MakeFile(ByVal name As String) As String
-        Dim file As String = Path.Combine(Root, name)
-        Directory.CreateDirectory(Path.GetDirectoryName(file))
-        System.IO.File.WriteAllText(file, "music")
-        Return file
-    End Function
 
     ''' <summary>
     ''' Clicks the button with the given text on the next window that opens, once ready says it
