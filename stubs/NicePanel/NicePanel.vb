@@ -153,6 +153,15 @@ Public Class NicePanel
     End Function
 
     ''' <summary>
+    ''' The header button that is switched on at the location, or -1.
+    ''' </summary>
+    Private Function ButtonAt(ByVal location As Point) As Integer
+        If CloseButton AndAlso ButtonBounds(0).Contains(location) Then Return 0
+        If MinimizeButton AndAlso ButtonBounds(1).Contains(location) Then Return 1
+        Return -1
+    End Function
+
+    ''' <summary>
     ''' Everything is painted as background, so transparent child controls show it too.
     ''' </summary>
     Protected Overrides Sub OnPaintBackground(ByVal e As PaintEventArgs)
@@ -204,8 +213,7 @@ Public Class NicePanel
 
     Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
         MyBase.OnMouseDown(e)
-        Dim onButton As Boolean = (CloseButton AndAlso ButtonBounds(0).Contains(e.Location)) OrElse (MinimizeButton AndAlso ButtonBounds(1).Contains(e.Location))
-        If e.Button = MouseButtons.Left AndAlso Not onButton AndAlso (e.Y < Style.HeaderStyle.Size OrElse MouseMoveTarget = MouseMoveTarget.Panel) Then
+        If e.Button = MouseButtons.Left AndAlso ButtonAt(e.Location) < 0 AndAlso (e.Y < Style.HeaderStyle.Size OrElse MouseMoveTarget = MouseMoveTarget.Panel) Then
             mDragFrom = e.Location
             mDragging = True
         End If
@@ -226,10 +234,11 @@ Public Class NicePanel
 
     Protected Overrides Sub OnMouseClick(ByVal e As MouseEventArgs)
         MyBase.OnMouseClick(e)
-        If CloseButton AndAlso ButtonBounds(0).Contains(e.Location) Then
-            FindForm().Close()
-        ElseIf MinimizeButton AndAlso ButtonBounds(1).Contains(e.Location) Then
-            FindForm().WindowState = FormWindowState.Minimized
-        End If
+        Select Case ButtonAt(e.Location)
+            Case 0
+                FindForm().Close()
+            Case 1
+                FindForm().WindowState = FormWindowState.Minimized
+        End Select
     End Sub
 End Class
