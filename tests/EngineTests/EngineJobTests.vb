@@ -193,8 +193,6 @@ Public Class EngineJobTests
 
     <Fact>
     Public Sub UnexpectedErrorIsReportedAsFailedAndLogged()
-        Dim log As String = Path.Combine(Root, "eventlog")
-        Environment.SetEnvironmentVariable("MONO_EVENTLOG_TYPE", "local:" & log)
         Directory.CreateDirectory(Path.GetDirectoryName(LibraryXml))
         File.WriteAllText(LibraryXml, "this is no library")
 
@@ -202,8 +200,7 @@ Public Class EngineJobTests
 
         Assert.IsAssignableFrom(Of Xml.XmlException)(client.Failure)
         Assert.True(client.Cancelled)
-        Dim logged As Func(Of String) = Function() String.Concat(From entry In Directory.GetFiles(log, "*.log", SearchOption.AllDirectories) Select File.ReadAllText(entry))
-        SpinWait.SpinUntil(Function() Directory.Exists(log) AndAlso logged().Contains(client.Failure.Message), 10000)
-        Assert.Contains(client.Failure.Message, logged())
+        SpinWait.SpinUntil(Function() EventLogText().Contains(client.Failure.Message), 10000)
+        Assert.Contains(client.Failure.Message, EventLogText())
     End Sub
 End Class

@@ -16,10 +16,12 @@ Public MustInherit Class Scratch
 
     Protected ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "itlu-" & Guid.NewGuid.ToString("N"))
     Protected ReadOnly LibraryXml As String = Path.Combine(Root, "Music", "iTunes", "iTunes Music Library.xml")
+    Private ReadOnly EventLogFolder As String = Path.Combine(Root, "eventlog")
 
     Protected Sub New()
         Directory.CreateDirectory(Root)
         Environment.SetEnvironmentVariable("XDG_MUSIC_DIR", Path.Combine(Root, "Music"))
+        Environment.SetEnvironmentVariable("MONO_EVENTLOG_TYPE", "local:" & EventLogFolder)
     End Sub
 
     Public Overridable Sub Dispose() Implements IDisposable.Dispose
@@ -34,6 +36,14 @@ Public MustInherit Class Scratch
         Directory.CreateDirectory(Path.GetDirectoryName(file))
         System.IO.File.WriteAllText(file, "music")
         Return file
+    End Function
+
+    ''' <summary>
+    ''' What Mono has written to the event log in the scratch folder.
+    ''' </summary>
+    Protected Function EventLogText() As String
+        If Not Directory.Exists(EventLogFolder) Then Return ""
+        Return String.Concat(From entry In Directory.GetFiles(EventLogFolder, "*.log", SearchOption.AllDirectories) Select System.IO.File.ReadAllText(entry))
     End Function
 
     ''' <summary>

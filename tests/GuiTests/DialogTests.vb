@@ -92,14 +92,11 @@ Public Class DialogTests
 
     <Fact>
     Public Sub ThreadExceptionIsLoggedAndEndsTheApplication()
-        Dim log As String = Path.Combine(Root, "eventlog")
-        Environment.SetEnvironmentVariable("MONO_EVENTLOG_TYPE", "local:" & log)
         Dim window As About = Shown(New About)
 
         Call New DefaultExceptionHandler().OnThreadException(Nothing, New ThreadExceptionEventArgs(New InvalidOperationException("broken on the UI thread")))
 
         Assert.False(window.Visible)
-        Dim logged As String = String.Concat(From entry In Directory.GetFiles(log, "*.log", SearchOption.AllDirectories) Select File.ReadAllText(entry))
-        Assert.Contains("broken on the UI thread", logged)
+        Assert.Contains("broken on the UI thread", EventLogText())
     End Sub
 End Class
