@@ -84,9 +84,13 @@ Public Class Controller
         Return form Is Nothing OrElse form.IsHandleCreated
     End Function
 
+    ''' <summary>
+    ''' A form whose handle is gone (the console's form after Application.Exit) is called directly:
+    ''' Mono reports InvokeRequired for it on any other thread, and Invoke would then throw.
+    ''' </summary>
     Private Sub CallClient(ByVal clientCall As MethodInvoker)
         Dim form As Control = TryCast(mClient, Control)
-        If form IsNot Nothing AndAlso form.InvokeRequired Then
+        If form IsNot Nothing AndAlso form.IsHandleCreated AndAlso form.InvokeRequired Then
             form.Invoke(clientCall)
         Else
             clientCall()

@@ -140,17 +140,28 @@ Public Class EngineJobTests
 
     <Fact>
     Public Sub MalformedDatabaseEndsTheRunAsFailed()
-        WriteLibrary(Path.Combine(Root, "music/gone.mp3"))
-        File.WriteAllText(Path.Combine(Root, "bad.xml"), File.ReadAllText(LibraryXml).Replace("<integer>1</integer>", "<integer>one</integer>"))
-        Dim config As Settings = NewSettings()
-        config.cleanITunesDB = True
-        config.iTunesXMLDB = Path.Combine(Root, "bad.xml")
-
-        Dim client As RecordingClient = Run(config)
+        Dim client As RecordingClient = Run(MalformedDatabase())
 
         Assert.NotNull(client.Failure)
         Assert.True(client.Cancelled)
         Assert.Single(LibraryPaths)
+    End Sub
+
+    <Fact>
+    Public Sub FailedRunCompletesAFormClientThatClosedInFailed()
+        Dim config As Settings = MalformedDatabase()
+        Dim client As New ClosingFormClient
+        Dim ui As New Thread(Sub()
+                                 Call New Controller(client).Start(config)
+                                 Application.Run(client)
+                             End Sub)
+        ui.SetApartmentState(ApartmentState.STA)
+        ui.Start()
+
+        Assert.True(client.Done.Wait(30000), "the engine did not complete")
+        Assert.True(ui.Join(30000))
+        FreeEngine()
+        Assert.True(client.Cancelled)
     End Sub
 
     <Fact>
@@ -202,5 +213,34 @@ Public Class EngineJobTests
         Assert.True(client.Cancelled)
         SpinWait.SpinUntil(Function() EventLogText().Contains(client.Failure.Message), 10000)
         Assert.Contains(client.Failure.Message, EventLogText())
+    End Sub
+End Class
+
+''' <summary>
+''' A form client that, like the console's AppConsole, ends the application when the run failed.
+''' </summary>
+Public Class ClosingFormClient
+    Inherits Form
+    Implements Interfaces.IClient
+
+    Public ReadOnly Done As New ManualResetEventSlim
+    Public Cancelled As Boolean
+
+    Public Sub Failed(ByVal e As Exception) Implements Interfaces.IClient.Failed
+        Application.Exit()
+    End Sub
+
+    Public Sub Completed(ByVal Cancelled As Boolean) Implements Interfaces.IClient.Completed
+        Me.Cancelled = Cancelled
+        Done.Set()
+    End Sub
+
+    Public Sub Start(ByVal Controller As Controller) Implements Interfaces.IClient.Start
+    End Sub
+
+    Public Sub Display(ByVal Text As Interfaces.ThreadMessage) Implements Interfaces.IClient.Display
+    End Sub
+
+    Public Sub ProgressUpdate(ByVal Percentage As Integer) Implements Interfaces.IClient.ProgressUpdate
     End Sub
 End Class

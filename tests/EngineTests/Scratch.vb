@@ -82,6 +82,18 @@ Public MustInherit Class Scratch
     End Function
 
     ''' <summary>
+    ''' Settings that clean the library against a database whose Track ID is not a number.
+    ''' </summary>
+    Protected Function MalformedDatabase() As Settings
+        WriteLibrary(Path.Combine(Root, "music/gone.mp3"))
+        File.WriteAllText(Path.Combine(Root, "bad.xml"), File.ReadAllText(LibraryXml).Replace("<integer>1</integer>", "<integer>one</integer>"))
+        Dim config As Settings = NewSettings()
+        config.cleanITunesDB = True
+        config.iTunesXMLDB = Path.Combine(Root, "bad.xml")
+        Return config
+    End Function
+
+    ''' <summary>
     ''' Starts the engine through a Controller and waits until the client is told it completed.
     ''' </summary>
     Protected Function Run(ByVal config As Settings, Optional ByVal client As RecordingClient = Nothing) As RecordingClient

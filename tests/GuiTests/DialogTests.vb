@@ -33,6 +33,19 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Public Sub FailedRunShowsItsMessageAndLetsTheDialogClose()
+        Dim status As New StatusDialog
+        status.start(MalformedDatabase())
+        status.Show()
+        WaitFor(Function() status.btnClose.Enabled)
+
+        Dim lines As String() = (From item As ListViewItem In status.lvStatus.Items Select item.Text).ToArray
+        Assert.Contains("Failed!", lines)
+        Assert.Contains("Conversion from string ""one"" to type 'Integer' is not valid.", lines)
+        Assert.False(status.btnAbort.Enabled)
+    End Sub
+
+    <Fact>
     Public Sub XMLOptionsKeepAPathOnlyByOK()
         Dim library As String = MakeFile("library.xml")
         MakeFile("Music/iTunes/iTunes Music Library.xml")
