@@ -369,7 +369,7 @@ Partial Class AppGUI
         '
         'txtExtension
         '
-        Me.txtExtension.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtExtension.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.txtExtension.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.txtExtension.Location = New System.Drawing.Point(88, 152)
         Me.txtExtension.Name = "txtExtension"
@@ -386,7 +386,7 @@ Partial Class AppGUI
         '
         'btnBrowse
         '
-        Me.btnBrowse.Anchor = System.Windows.Forms.AnchorStyles.Right
+        Me.btnBrowse.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnBrowse.BackColor = System.Drawing.Color.FromArgb(CType(CType(217, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(252, Byte), Integer))
         Me.btnBrowse.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.btnBrowse.Location = New System.Drawing.Point(240, 26)
@@ -422,7 +422,7 @@ Partial Class AppGUI
         '
         'lstLocations
         '
-        Me.lstLocations.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lstLocations.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.lstLocations.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.lstLocations.ContextMenuStrip = Me.cmsLstLocations
         Me.lstLocations.Location = New System.Drawing.Point(88, 80)
@@ -447,7 +447,7 @@ Partial Class AppGUI
         'txtLocation
         '
         Me.txtLocation.AcceptsReturn = True
-        Me.txtLocation.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtLocation.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.txtLocation.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.Suggest
         Me.txtLocation.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.FileSystem
         Me.txtLocation.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle

@@ -13,6 +13,7 @@ Public Class MainWindowTests
         Dim music As String = Path.GetDirectoryName(MakeFile("Music/a.mp3"))
         Dim more As String = Path.GetDirectoryName(MakeFile("More/b.mp3"))
         Dim gui As AppGUI = Shown(New AppGUI({"ITLUgui.exe"}))
+        Assert.True(gui.lstLocations.Top >= gui.btnAddLocation.Bottom, "the list lies under the Add button")
 
         gui.txtLocation.Text = music
         gui.btnAddLocation.PerformClick()
