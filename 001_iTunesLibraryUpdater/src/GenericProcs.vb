@@ -42,11 +42,13 @@ Public Module GenericProcs
     End Sub
     ''' <summary>
     ''' Builds a reduced plist that keeps only each track's Track ID and Location lines. Matching is
-    ''' case-insensitive, and each key must share its line with its value.
+    ''' case-insensitive, and each key must share its line with its value. A track without a
+    ''' Location is left out.
     ''' </summary>
     Friend Function convertXML(ByVal filename As String) As String
         Dim reader As New StreamReader(filename)
         Dim line As String
+        Dim trackID As String = Nothing
         Dim sbdr As New StringBuilder("<?xml version=""1.0"" encoding=""UTF-8""?>" & ControlChars.NewLine & _
                                "<plist version=""1.0"">")
 
@@ -54,14 +56,15 @@ Public Module GenericProcs
 
         Do Until line Is Nothing
             If InStr(line, "<key>Track ID</key>", CompareMethod.Text) > 0 Then
-                sbdr.Append(ControlChars.NewLine & ControlChars.Tab & "<dict>" & ControlChars.NewLine & _
-                            ControlChars.Tab & ControlChars.Tab & line.Trim)
+                trackID = line.Trim
             End If
 
-            ' Only a Location line closes the dict, so every Track ID line is expected to be
-            ' followed by one.
+            ' The dict is written whole at the Location line, with the Track ID line read last
+            ' before it.
             If InStr(line, "<key>Location</key>", CompareMethod.Text) > 0 Then
-                sbdr.Append(ControlChars.NewLine & ControlChars.Tab & ControlChars.Tab & line.Trim & _
+                sbdr.Append(ControlChars.NewLine & ControlChars.Tab & "<dict>" & ControlChars.NewLine & _
+                            ControlChars.Tab & ControlChars.Tab & trackID & _
+                            ControlChars.NewLine & ControlChars.Tab & ControlChars.Tab & line.Trim & _
                             ControlChars.NewLine & ControlChars.Tab & "</dict>")
             End If
 

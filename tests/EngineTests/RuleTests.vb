@@ -21,13 +21,14 @@ Public Class RuleTests
     Public Sub ConvertXMLKeepsTrackIDAndLocationOfEachTrackOnly()
         WriteLibrary("C:/a.mp3", "C:/b.mp3")
         File.WriteAllText(LibraryXml, File.ReadAllText(LibraryXml).
+            Replace("<key>Tracks</key>" & vbLf & vbTab & "<dict>", "<key>Tracks</key>" & vbLf & vbTab & "<dict>" & vbLf & "<dict>" & vbLf & "<key>Track ID</key><integer>9</integer>" & vbLf & "</dict>").
             Replace("<key>Location</key>", "<key>Name</key><string>x</string>" & vbLf & "<key>Location</key>").
             Replace("<array>", "<array>" & vbLf & "<dict><key>Track ID</key><integer>1</integer></dict>"))
 
         Dim converted As String = GenericProcs.convertXML(LibraryXml)
 
         Assert.Equal(2, converted.Split({"<dict>"}, StringSplitOptions.None).Length - 1)
-        Assert.Contains("<key>Location</key><string>file://localhost/C:/b.mp3</string>" & vbCrLf & vbTab & "</dict>", converted)
+        Assert.Contains("<integer>2</integer>" & vbCrLf & vbTab & vbTab & "<key>Location</key><string>file://localhost/C:/b.mp3</string>" & vbCrLf & vbTab & "</dict>", converted)
         Assert.DoesNotContain("Name", converted)
         Assert.EndsWith("</plist>", converted)
     End Sub
