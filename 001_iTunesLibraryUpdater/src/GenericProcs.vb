@@ -9,9 +9,10 @@ Imports System.Web.HttpUtility
 Public Module GenericProcs
     Friend Function convertLocations2ANSI(ByVal text As String) As String
         ' HtmlDecode runs after UrlDecode so XML entities such as &amp; left in the text are also
-        ' resolved. The localhost prefix is removed only after the slashes are turned into
-        ' backslashes, because it is matched in backslash form.
-        Dim tmp As String = HtmlDecode(UrlDecode(text)). _
+        ' resolved. A plus sign in a location is part of the file name, so it is escaped first and
+        ' UrlDecode does not read it as a space. The localhost prefix is removed only after the
+        ' slashes are turned into backslashes, because it is matched in backslash form.
+        Dim tmp As String = HtmlDecode(UrlDecode(text.Replace("+", "%2B"))). _
             Replace("//", "\\"). _
             Replace("/", "\"). _
             Replace("file:\\localhost", ""). _

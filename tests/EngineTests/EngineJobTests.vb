@@ -13,7 +13,7 @@ Public Class EngineJobTests
     <Fact>
     Public Sub CleanRemovesTracksWhoseFileIsMissing()
         Dim kept As String = MakeFile("music/a.mp3")
-        WriteLibrary(kept, Path.Combine(Root, "music/gone.mp3"), "Z:/Music/elsewhere.mp3")
+        WriteLibrary(kept, Path.Combine(Root, "music/gone+lost.mp3"), "Z:/Music/elsewhere.mp3")
         Dim config As Settings = NewSettings()
         config.cleanITunesDB = True
 
@@ -21,7 +21,7 @@ Public Class EngineJobTests
 
         Assert.False(client.Cancelled)
         Assert.Equal(2, client.Texts(Kind.FileDelete).Length)
-        Assert.Contains("Removed track: \\" & Path.Combine(Root, "music/gone.mp3").TrimStart("/"c).Replace("/", "\"), client.Texts(Kind.FileDelete))
+        Assert.Contains("Removed track: \\" & Path.Combine(Root, "music/gone+lost.mp3").TrimStart("/"c).Replace("/", "\"), client.Texts(Kind.FileDelete))
         Assert.Equal({kept}, LibraryPaths)
     End Sub
 
