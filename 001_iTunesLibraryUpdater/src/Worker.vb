@@ -242,6 +242,9 @@ Friend Class Worker
             mController.Failed(ex)
             mController.Completed(True)
             Call New DefaultExceptionHandler().OnGenericException(ex)
+        Finally
+            ' Gives the slot back, so that the next run, in this process or another, can start.
+            singleInstance.Release()
         End Try
     End Sub
 

@@ -106,23 +106,14 @@ Public MustInherit Class Scratch
     End Function
 
     ''' <summary>
-    ''' A finished worker keeps the engine's named semaphore until it is collected, as AppGUI collects
-    ''' after each run. Mono's conservative collector may keep a finished worker alive for long, so a
-    ''' test that still finds the slot taken after collecting gives it back itself.
+    ''' Waits until the finished run has given the engine's named semaphore back, as the worker does
+    ''' once it has told its client that it completed.
     ''' </summary>
     Protected Shared Sub FreeEngine()
-        For attempt As Integer = 1 To 20
-            GC.Collect()
-            GC.WaitForPendingFinalizers()
-            GC.Collect()
-            Using engine As New Semaphore(1, 1, "iTLU")
-                If engine.WaitOne(0) OrElse attempt = 20 Then
-                    engine.Release()
-                    Return
-                End If
-            End Using
-            Thread.Sleep(50)
-        Next
+        Using engine As New Semaphore(1, 1, "iTLU")
+            Assert.True(engine.WaitOne(10000), "the finished run kept the engine's slot")
+            engine.Release()
+        End Using
     End Sub
 End Class
 
