@@ -21,6 +21,11 @@ Friend Class Worker
 
     Private thisThread As System.Threading.Thread
     Private suspendItunesEvents As Boolean
+    ''' <summary>
+    ''' Reset while iTunes takes no COM calls. The worker waits on it before each track, so it
+    ''' pauses only between its own steps.
+    ''' </summary>
+    Private iTunesReady As New System.Threading.ManualResetEvent(True)
 
     ''' <summary>
     ''' The named semaphore with count 1 is shared across processes, so only one process at a
@@ -315,6 +320,7 @@ Friend Class Worker
         ' iTunes COM collections are 1-based, hence cnt + 1. For Count = 3 the items read are
         ' 3, 2, 1.
         For cnt = col.Count - 1 To 0 Step -1
+            iTunesReady.WaitOne()
             Call mController.IncreasePercent()
             iTunesTrack = col(cnt + 1)
             If mController.Running Then
@@ -372,6 +378,7 @@ Friend Class Worker
 
         ' Counts down so deleting tracks does not disturb the indexes still to visit.
         For cnt As Integer = iTunesLibrary.Count - 1 To 0 Step -1
+            iTunesReady.WaitOne()
             Location = CType(iTunesLibrary(cnt), ITunesTrack).location
             Call mController.IncreasePercent()
             If Not mConfiguration.cleanSynchro Then
@@ -408,6 +415,7 @@ Friend Class Worker
         iTunesLibrary = CType(iTunesLibrary.Clone, ITunesTrackCollection)
 
         For cnt = localFiles.Count - 1 To 0 Step -1
+            iTunesReady.WaitOne()
             Call mController.IncreasePercent()
             path = CStr(localFiles(cnt))
             ' Search returns Nothing when the path is not yet in the library.
@@ -433,6 +441,7 @@ Friend Class Worker
         Dim cnt As Integer
         mController.Display(New Interfaces.ThreadMessage(Interfaces.ThreadMessage.Type.Information, "Updating iTunes trackinfo"))
         For cnt = col.Count - 1 To 0 Step -1
+            iTunesReady.WaitOne()
             Call mController.IncreasePercent()
             iTunesTrack = col(cnt + 1)
             If mController.Running Then
@@ -473,11 +482,11 @@ Friend Class Worker
 
     ''' <summary>
     ''' Fires when iTunes blocks COM calls, for example while a dialog is open. The worker
-    ''' thread stays suspended until the enabled event resumes it.
+    ''' waits before its next track until the enabled event lets it go on.
     ''' </summary>
     Private Sub iTunes_OnCOMCallsDisabledEvent1(ByVal reason As iTunesLib.ITCOMDisabledReason) Handles iTunes.OnCOMCallsDisabledEvent
         If Not suspendItunesEvents Then
-            thisThread.Suspend()
+            iTunesReady.Reset()
             mController.Display(New Interfaces.ThreadMessage(Interfaces.ThreadMessage.Type.Failure, "Close any open dialogs in iTunes"))
             mController.Display(New Interfaces.ThreadMessage(Interfaces.ThreadMessage.Type.Failure, "Waiting for iTunes to become ready"))
         End If
@@ -486,28 +495,30 @@ Friend Class Worker
     Private Sub iTunes_OnCOMCallsEnabledEvent() Handles iTunes.OnCOMCallsEnabledEvent
         If Not suspendItunesEvents Then
             mController.Display(New Interfaces.ThreadMessage(Interfaces.ThreadMessage.Type.Information, "iTunes is back again!"))
-            thisThread.Resume()
+            iTunesReady.Set()
         End If
     End Sub
 
     ''' <summary>
-    ''' The worker is suspended until the user answers the quit prompt.
+    ''' The worker waits until the user answers the quit prompt: iTunes then takes COM calls
+    ''' again, or quits.
     ''' </summary>
     Private Sub iTunes_OnAboutToPromptUserToQuitEvent() Handles iTunes.OnAboutToPromptUserToQuitEvent
         If Not suspendItunesEvents Then
             mController.Display(New Interfaces.ThreadMessage(Interfaces.ThreadMessage.Type.Failure, "iTunes requests exit"))
-            thisThread.Suspend()
+            iTunesReady.Reset()
         End If
     End Sub
 
     ''' <summary>
     ''' Fires when iTunes is closed by something other than CloseITunes, so the run ends as
-    ''' failed.
+    ''' failed. A waiting worker then goes on to its end and gives its slot back.
     ''' </summary>
     Private Sub iTunes_OnQuittingEvent() Handles iTunes.OnQuittingEvent
         If Not suspendItunesEvents Then
             mController.Display(New Interfaces.ThreadMessage(Interfaces.ThreadMessage.Type.Failure, "iTunes has been closed"))
             mController.Completed(True)
+            iTunesReady.Set()
         End If
     End Sub
 
