@@ -27,7 +27,7 @@ Public Class StatusDialog
     End Sub
 
     Public Sub cleanStatus()
-        lvStatus.Clear()
+        lvStatus.Items.Clear()
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.Click
@@ -126,6 +126,7 @@ Public Class StatusDialog
     Private Declare Function GetSystemMetrics Lib "user32" (ByVal nIndex As Integer) As Integer
     Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
         lvStatus.Columns(0).Width = Me.lvStatus.Width - GetSystemMetrics(SM_CXVSCROLL) - 1
+        MyBase.OnLoad(e)
     End Sub
 
     Private Sub AlignHeader()

@@ -60,7 +60,7 @@ Partial Public Class XMLOptions
     End Sub
 
     Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
-        Me.dlgFileOpen.InitialDirectory = iTunesLibraryUpdater.GenericProcs.getDefaultXMLPath
+        Me.dlgFileOpen.InitialDirectory = IO.Path.GetDirectoryName(iTunesLibraryUpdater.GenericProcs.getDefaultXMLPath)
         If Me.dlgFileOpen.ShowDialog = Windows.Forms.DialogResult.OK Then
             ' This replaces the path even while rbAuto is checked, so the next load shows manual
             ' mode.

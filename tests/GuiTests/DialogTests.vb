@@ -15,6 +15,7 @@ Public Class DialogTests
         Dim config As New Settings With {.addNewFiles = True}
         config.localDirectories.Add(Path.GetDirectoryName(MakeFile("Music/a.mp3")))
         Dim status As New StatusDialog
+        status.cleanStatus()
         status.start(config)
         Dim closing As New ComponentModel.CancelEventArgs
 
@@ -24,6 +25,7 @@ Public Class DialogTests
         status.Show()
         WaitFor(Function() status.btnClose.Enabled)
 
+        Assert.Equal(1, status.lvStatus.Columns.Count)
         Assert.Equal("Please wait...", status.lvStatus.Items(1).Text)
         Assert.Equal("Task aborted!", status.lvStatus.Items(status.lvStatus.Items.Count - 1).Text)
         Assert.False(status.btnAbort.Enabled)
