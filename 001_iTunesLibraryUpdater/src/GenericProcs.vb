@@ -93,15 +93,15 @@ Public Module GenericProcs
         ' The mask keeps the low three bits. 2 to 6 match the Win32 DRIVE_* codes, and 0, 1 and 7
         ' become Unknown.
         Select Case CInt(GetDriveType(path) And 7)
-            Case 2
+            Case driveTypes.Removeable
                 Return driveTypes.Removeable
-            Case 3
+            Case driveTypes.Fixed
                 Return driveTypes.Fixed
-            Case 4
+            Case driveTypes.Network
                 Return driveTypes.Network
-            Case 5
+            Case driveTypes.CDROM
                 Return driveTypes.CDROM
-            Case 6
+            Case driveTypes.RAMDisk
                 Return driveTypes.RAMDisk
             Case Else
                 Return driveTypes.Unknown
@@ -111,10 +111,8 @@ Public Module GenericProcs
     ''' Reduces a path to its root, for example "C:\Music\a.mp3" to "C:\".
     ''' </summary>
     Private Function StripPathToRoot(ByVal sPath As String) As String
-        Dim strReturn As String
         PathStripToRoot(sPath)
-        strReturn = TrimNull(sPath)
-        Return strReturn
+        Return TrimNull(sPath)
     End Function
     ''' <summary>
     ''' Returns the text before the first Chr(0), or the whole string if there is none.

@@ -76,16 +76,16 @@ Friend Class Worker
 
             ' Walks backwards because RemoveAt shifts later entries down. Counting forwards
             ' would skip the entry after each one removed.
-            For clientWaitTime = mConfiguration.localDirectories.Count - 1 To 0 Step -1
+            For cnt As Integer = mConfiguration.localDirectories.Count - 1 To 0 Step -1
                 ' Every directory kept ends with a backslash.
-                If Not CStr(mConfiguration.localDirectories(clientWaitTime)).EndsWith("\") Then
-                    mConfiguration.localDirectories(clientWaitTime) = CStr(mConfiguration.localDirectories(clientWaitTime)) & "\"
+                If Not CStr(mConfiguration.localDirectories(cnt)).EndsWith("\") Then
+                    mConfiguration.localDirectories(cnt) = CStr(mConfiguration.localDirectories(cnt)) & "\"
                 End If
-                If Not GenericProcs.pathExists(CStr(mConfiguration.localDirectories(clientWaitTime))) Then
-                    mController.Display(New Interfaces.ThreadMessage(Interfaces.ThreadMessage.Type.Information, "Skipping invalid location: " & CStr(mConfiguration.localDirectories(clientWaitTime))))
-                    mConfiguration.localDirectories.RemoveAt(clientWaitTime)
+                If Not GenericProcs.pathExists(CStr(mConfiguration.localDirectories(cnt))) Then
+                    mController.Display(New Interfaces.ThreadMessage(Interfaces.ThreadMessage.Type.Information, "Skipping invalid location: " & CStr(mConfiguration.localDirectories(cnt))))
+                    mConfiguration.localDirectories.RemoveAt(cnt)
                 End If
-            Next clientWaitTime
+            Next cnt
 
             ' With no folders there is no local list, so adding and synchro cleaning are
             ' switched off. Cleaning by file existence can still run.
@@ -484,7 +484,7 @@ Friend Class Worker
     ''' Fires when iTunes blocks COM calls, for example while a dialog is open. The worker
     ''' waits before its next track until the enabled event lets it go on.
     ''' </summary>
-    Private Sub iTunes_OnCOMCallsDisabledEvent1(ByVal reason As iTunesLib.ITCOMDisabledReason) Handles iTunes.OnCOMCallsDisabledEvent
+    Private Sub iTunes_OnCOMCallsDisabledEvent(ByVal reason As iTunesLib.ITCOMDisabledReason) Handles iTunes.OnCOMCallsDisabledEvent
         If Not suspendItunesEvents Then
             iTunesReady.Reset()
             mController.Display(New Interfaces.ThreadMessage(Interfaces.ThreadMessage.Type.Failure, "Close any open dialogs in iTunes"))
