@@ -2,7 +2,6 @@ using System;
 using System.Windows.Forms;
 using iTunesLibraryUpdater;
 using ITLUconsole.My;
-using Microsoft.VisualBasic.CompilerServices;
 using Microsoft.VisualBasic;
 
 namespace ITLUconsole
@@ -136,10 +135,7 @@ namespace ITLUconsole
                                     }
                                     catch (Exception ex)
                                     {
-                                        ProjectData.SetProjectError(ex);
-                                        Exception e = ex;
-                                        System.Console.WriteLine("Couldn't open profile: " + e.Message);
-                                        ProjectData.ClearProjectError();
+                                        System.Console.WriteLine("Couldn't open profile: " + ex.Message);
                                     }
                                 }
                                 else 

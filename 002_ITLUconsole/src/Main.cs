@@ -22,20 +22,14 @@ namespace ITLUconsole
                 // relies on.
                 System.Windows.Forms.Application.Run(new AppConsole(System.Environment.GetCommandLineArgs()));
             }
-            catch (ObjectDisposedException ex)
+            catch (ObjectDisposedException)
             {
                 // This is expected when parsing fails and Quit closes the form before Run starts,
                 // so it is ignored.
-                ProjectData.SetProjectError(ex);
-                ObjectDisposedException odex = ex;
-                ProjectData.ClearProjectError();
             }
             catch (Exception ex)
             {
-                ProjectData.SetProjectError(ex);
-                Exception ed = ex;
-                deh.OnGenericException(ed);
-                ProjectData.ClearProjectError();
+                deh.OnGenericException(ex);
             }
         }
     }
