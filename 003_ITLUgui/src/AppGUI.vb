@@ -29,13 +29,13 @@ Public Class AppGUI
         ' default settings stay in use.
         If arguments.Length >= 2 Then
             'First argument has to be the path of the app
-            Dim that As String, loaded As Settings = New Settings
-            that = arguments(1)
+            Dim profilePath As String, loaded As Settings = New Settings
+            profilePath = arguments(1)
             ' Nothing means the file did not load, and config then keeps its defaults.
-            loaded = loaded.LoadConfigFromFile(that)
+            loaded = loaded.LoadConfigFromFile(profilePath)
             If Not IsNothing(loaded) Then
                 config = loaded
-                lblFooterText.Text = "Loaded profile from " & that
+                lblFooterText.Text = "Loaded profile from " & profilePath
                 Console.WriteLine()
             Else
                 lblFooterText.Text = "Invalid profile"
@@ -62,7 +62,7 @@ Public Class AppGUI
         chkRecursiveScan.Checked = config.recurseSubDir
         chkUpdateTrackinfo.Checked = config.updateTrackinfo
         chkUpdateIpod.Checked = config.updateIPod
-        txtExtension.Text = config.musicExtensionPattern.ToString
+        txtExtension.Text = config.musicExtensionPattern
 
         'Add the locations in config to lstLocations
         lstLocations.Items.Clear()
@@ -87,7 +87,7 @@ Public Class AppGUI
         ' not survive into the next run or profile.
         With config.localDirectories
             .Clear()
-            .AddRange(CType(lstLocations.Items, ICollection))
+            .AddRange(lstLocations.Items)
         End With
 
     End Sub
@@ -158,8 +158,7 @@ Public Class AppGUI
     End Sub
 
     Private Sub txtLocation_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtLocation.KeyUp
-        ' Key code 13 is Enter.
-        If e.KeyValue = 13 Then
+        If e.KeyValue = Keys.Enter Then
             btnAddLocation_Click(Me, New EventArgs)
             e.Handled = True
         End If
@@ -168,7 +167,7 @@ Public Class AppGUI
     Private Sub txtLocation_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtLocation.KeyPress
         ' Swallows the Enter character so it never reaches the single-line box. The add itself
         ' happens in KeyUp.
-        If e.KeyChar = ChrW(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             e.Handled = True
         End If
     End Sub
@@ -178,8 +177,7 @@ Public Class AppGUI
     End Sub
 
     Private Sub lstLocations_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lstLocations.KeyUp
-        ' Key code 46 is Delete.
-        If e.KeyValue = 46 Then
+        If e.KeyValue = Keys.Delete Then
             btnRemoveLocation_Click(Me, New EventArgs)
         End If
     End Sub

@@ -34,7 +34,7 @@ Public Class StatusDialog
         Me.Close()
     End Sub
 
-    Private Sub cmdAbort_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAbort.Click
+    Private Sub btnAbort_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAbort.Click
         ' The wait line goes in before Cancel so it comes before any completion line. Abort is
         ' then disabled to stop repeat cancels.
         With lvStatus.Items.Add("Please wait...", 2)
