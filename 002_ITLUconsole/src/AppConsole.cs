@@ -307,7 +307,7 @@ namespace ITLUconsole
         /// <summary>
         /// Percentage updates are not shown on the console.
         /// </summary>
-        public void ProgressUpdate(int Procentage)
+        public void ProgressUpdate(int Percentage)
         {
 
         }
