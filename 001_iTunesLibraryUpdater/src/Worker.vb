@@ -19,7 +19,6 @@ Friend Class Worker
 
     Private semaphoreHandle As Long
 
-    Private thisThread As System.Threading.Thread
     Private suspendItunesEvents As Boolean
     ''' <summary>
     ''' Reset while iTunes takes no COM calls. The worker waits on it before each track, so it
@@ -46,8 +45,6 @@ Friend Class Worker
         Dim localFiles As ArrayList = New ArrayList
         'read local files
         Dim path As String
-
-        thisThread = System.Threading.Thread.CurrentThread
 
         Dim clientWaitTime As Integer
         ' Polls every 100 ms until the controller is ready. The check runs after the
